@@ -1,0 +1,82 @@
+Public Class TimerSelector
+    Public Enum TFORMAT
+        HOUR_12
+        HOUR_24
+    End Enum
+    Property SelectedDateTime() As TimeSpan
+        Get
+            If C_Format = TFORMAT.HOUR_12 Then
+                ' AMPM_SW on means AM; PM adds 12, so 3 PM gives 15.
+                Return New TimeSpan(IIf(AMPM_SW.Value, HOUR.Value, 12 + HOUR.Value), MINUTE.Value, SECONDS.Value)
+            Else
+                Return New TimeSpan(HOUR.Value, MINUTE.Value, SECONDS.Value)
+            End If
+        End Get
+        Set(value As TimeSpan)
+            If C_Format = TFORMAT.HOUR_12 Then
+                ' Hours above 12 become PM, so 17 shows as 5 PM.
+                If (value.Hours > 12) Then
+                    HOUR.Value = value.Hours - 12
+                    AMPM_SW.Value = False
+                Else
+                    HOUR.Value = value.Hours
+                    AMPM_SW.Value = True
+                End If
+                MINUTE.Value = value.Minutes
+                SECONDS.Value = value.Seconds
+            Else
+                AMPM_SW.Visible = False
+                HOUR.Value = value.Hours
+                MINUTE.Value = value.Minutes
+                SECONDS.Value = value.Seconds
+            End If
+        End Set
+    End Property
+    ''' <summary>
+    ''' Starts at HOUR_12 to match the designer's HOUR range of 1 to 12.
+    ''' </summary>
+    Private C_Format As TFORMAT = TFORMAT.HOUR_12
+
+    Private Sub IntegerInput2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HOUR.ValueChanged, MINUTE.ValueChanged
+    End Sub
+    Private Sub SwitchButton1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SwitchButton1.ValueChanged
+        Dim lTime As TimeSpan
+        Dim lHour As Integer
+        If SwitchButton1.Value Then
+            C_Format = TFORMAT.HOUR_24
+            ' Converted here because C_Format is already HOUR_24, so the getter would skip the
+            ' AM/PM step.
+            lTime = New TimeSpan(IIf(AMPM_SW.Value, HOUR.Value, 12 + HOUR.Value), MINUTE.Value, SECONDS.Value)
+            HOUR.MaxValue = 24
+            HOUR.MinValue = 0
+            SelectedDateTime = lTime
+            AMPM_SW.Visible = False
+        Else
+            C_Format = TFORMAT.HOUR_12
+            AMPM_SW.Visible = True
+            ' The hour is split before the range narrows to 1-12, so 15 becomes 3 PM.
+            If HOUR.Value > 12 Then
+                lHour = HOUR.Value - 12
+                AMPM_SW.Value = False
+            Else
+                lHour = HOUR.Value
+                AMPM_SW.Value = True
+            End If
+
+            HOUR.MaxValue = 12
+            HOUR.MinValue = 1
+            HOUR.Value = lHour
+        End If
+    End Sub
+
+    Private Sub LabelX3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LabelX3.Click
+
+    End Sub
+
+    Private Sub TimerSelector_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Switches to 24-hour first, so HOUR accepts 0 to 24 before the current hour is assigned
+        ' below.
+        SwitchButton1.Value = True
+        SelectedDateTime = Now.TimeOfDay
+    End Sub
+End Class
