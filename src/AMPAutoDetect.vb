@@ -64,6 +64,17 @@ Partial Public Class AMPAutoDetect
         ScanPort()
     End Sub
 
+    ' Sends the probe on the port at Cur_Port_Index; Timeout or AMP_CTX_OnParsed takes the answer.
+    Private Sub ScanPort()
+        CurrentCom = SPorts(Cur_Port_Index)
+        STE_SERIALPORT = New SerialInterface(CurrentCom, AddressOf AMP_CTX.Write)
+        If STE_SERIALPORT.Send(amp_data, 0, amp_data.Length) Then
+            TO_Timer.Start()
+        Else
+            Timeout(True)
+        End If
+    End Sub
+
     ''' <summary>
     ''' When called by TO_Timer this runs on a thread-pool thread, so WriteToLog and On_FinishedCB
     ''' may run off the UI thread.

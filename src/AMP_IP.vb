@@ -51,6 +51,7 @@ Public Class AMP_IP
         Program_Timer_PT1801 = &H54
         General = &H47
         Battery_Charger = &H42
+        Trigger_TT1805 = &H74
     End Enum
 
     ''' <summary>
@@ -113,6 +114,7 @@ Public Class AMP_IP
 
     Public Enum Address_Type As Byte
         Standard = &HFF
+        Module_1 = 0
     End Enum
 
     Public Structure Header

@@ -18,6 +18,7 @@ Public Class MainUI
    ''' The index is the state code sent to the device. ChannelState items use the same order.
    ''' </summary>
    Private CSTATESTR() As String = {"SKIP", "ON", "OFF", "PULSE"}
+   Private Const CSKIP As Byte = 0, CON As Byte = 1, COFF As Byte = 2, CPULSE As Byte = 3
    ''' <summary>
    ''' Monday comes first and the index matches the DayOfWeek flags, unlike seldays, which starts
    ''' with Sunday.
@@ -131,6 +132,22 @@ Public Class MainUI
         Threading.Thread.Sleep(10)
         AMP_CTX.Get_Device_Info_PT1801(Header, AMP_IP.Packet_Type.Remote_Info_Read, AMP_IP.Category_Type.Program_Timer_PT1801, LoadingIndex)
       Threading.Thread.Sleep(300)
+   End Sub
+
+   ''' <summary>
+   ''' AMPAutoDetect's result, called off the UI thread. A found timer's port is opened for the download.
+   ''' </summary>
+   Public Sub DeviceFound(ByVal res As AMPAutoDetect.PortDetectInfo)
+      If Me.InvokeRequired Then
+         Me.Invoke(New MethodInvoker(Sub() DeviceFound(res)))
+         Return
+      End If
+      If res.found_flag Then
+         Device_Address = res.AMP_Header.Source_Address
+         STE_SERIALPORT = New SerialInterface(res.portname, AddressOf AMP_CTX.Write)
+         AMP_CTX.IO_Send = AddressOf STE_SERIALPORT.Send
+         DownloadSchedules(True)
+      End If
    End Sub
 
    Public Sub WriteToLog(ByVal s As String)

@@ -65,6 +65,14 @@ Public Class SerialInterface
                                                                                                           ' port is closed, EndRead throws and the catch ends
                                                                                                           ' this loop.
                                                                                                           SerialReadAsync()
+                                                                                                      Catch ex As TimeoutException
+                                                                                                          ' Mono ends a read that sees no byte within ReadTimeout
+                                                                                                          ' this way, where .NET Framework returns zero bytes. A port
+                                                                                                          ' closed meanwhile still ends the loop.
+                                                                                                          Try
+                                                                                                              SerialReadAsync()
+                                                                                                          Catch
+                                                                                                          End Try
                                                                                                       Catch ex As Exception
 
                                                                                                       End Try
