@@ -32,7 +32,7 @@ Partial Public Class AMPAutoDetect
 
         AMP_CTX = New AMP_IP(Nothing, False)
         On_FinishedCB = OnFinishedCallback
-        expected_Device = expected_device
+        Me.expected_Device = expected_device
         WriteToLog = LogWrite
         'Construct AMPPacket
 
