@@ -39,9 +39,12 @@ for _ in $(seq 50); do
     [ -e /dev/ttyUSB0 ] && [ -e "$PT1801_DEVICE_SIDE" ] && break
     sleep 0.1
 done
-# Holding the program's side open keeps the line up while the program closes and reopens it.
-sleep infinity < /dev/ttyUSB0 &
-pids+=($!)
+# Holding both sides open keeps the line up while the program or the device closes and reopens
+# its end.
+for side in /dev/ttyUSB0 "$PT1801_DEVICE_SIDE"; do
+    sleep infinity < "$side" &
+    pids+=($!)
+done
 
 if [ "$start_device" = 1 ]; then
     mono "$PT1801_DEVICE_EXE" "$PT1801_DEVICE_SIDE" &
