@@ -415,10 +415,9 @@ Public Class MainUI
                     .WriteByte(CType(DataSch.MONTH, Byte))
                     Dim t As Byte
                     Try
-                        ' Only the last two digits of the year are sent, e.g. 2024 becomes "24"
-                        ' and then byte 24. A year with fewer than four digits, such as the 0 used
-                        ' for recurring schedules, makes Substring throw, so 0 is sent.
-                        t = DataSch.YEAR.ToString.Substring(2, 2)
+                        ' Only the last two digits of the year are sent, e.g. 2024 and 24 both
+                        ' become byte 24, and the 0 used for recurring schedules stays 0.
+                        t = DataSch.YEAR Mod 100
                     Catch ex As Exception
                         t = 0
                     End Try
@@ -574,7 +573,7 @@ Public Class MainUI
                     ScheduleData.DAY = SplitArr(0)
                 Else
                     For Each DayIndex As String In SplitArr
-                        DayBoolean(GetDayIndex(DayIndex)) = True
+                        If DayIndex <> "" Then DayBoolean(GetDayIndex(DayIndex)) = True
                     Next
                     ScheduleData.YEAR = 0
                     ScheduleData.MONTH = 0

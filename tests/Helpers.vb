@@ -38,8 +38,10 @@ Friend Module UI
         poll.Start()
     End Sub
 
+    ' The texts a window shows; Mono's message box draws its message from a field of its own.
     Function Texts(box As Control) As String
-        Return box.Text & " " & String.Join(" ", box.Controls.Cast(Of Control)().Select(AddressOf Texts))
+        Dim message As FieldInfo = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Return box.Text & " " & message?.GetValue(box) & " " & String.Join(" ", box.Controls.Cast(Of Control)().Select(AddressOf Texts))
     End Function
 
     Sub Press(box As Form, caption As String)
