@@ -48,8 +48,18 @@ Friend Module UI
         AllButtons(box).First(Function(b) b.Text.Replace("&", "") = caption).PerformClick()
     End Sub
 
+    ' Types the path into a file dialog's name box and presses its Save or Open button.
+    Sub ChooseFile(box As Form, path As String)
+        AllControls(box).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+        AllButtons(box).First(Function(b) {"Save", "Open"}.Contains(b.Text.Replace("&", ""))).PerformClick()
+    End Sub
+
+    Private Function AllControls(owner As Control) As IEnumerable(Of Control)
+        Return owner.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
+    End Function
+
     Private Function AllButtons(owner As Control) As IEnumerable(Of Button)
-        Return owner.Controls.OfType(Of Button)().Concat(owner.Controls.Cast(Of Control)().SelectMany(AddressOf AllButtons))
+        Return AllControls(owner).OfType(Of Button)()
     End Function
 
 End Module
@@ -106,6 +116,8 @@ Public MustInherit Class JobTest
 
     Protected Sub New()
         Environment.CurrentDirectory = Folder
+        ' Mono's file dialogs open on the desktop folder and stop to say so when it is missing.
+        IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
         Device = New DeviceStandIn()
         Main = New MainUI()
         Main.Show()
