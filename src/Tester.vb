@@ -1,6 +1,6 @@
 Public Class Tester
     Dim STE_SERIALPORT As SerialInterface
-    Private WithEvents AMP_CTX As AMP_IP
+    Private WithEvents AMP_CTX As New AMP_IP(Me, True)
     Dim timeout As New TimeoutTimer(500, Sub() MsgBox("okay"))
 
 #Region "Control Events"
@@ -16,6 +16,8 @@ Public Class Tester
         ' With this check off, handlers raised off the UI thread can write to TextBox1 without an
         ' exception.
         System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
+        STE_SERIALPORT = New SerialInterface(My.Computer.Ports.SerialPortNames(0), AddressOf AMP_CTX.Write)
+        AMP_CTX.IO_Send = AddressOf STE_SERIALPORT.Send
     End Sub
 
 #End Region

@@ -49,3 +49,37 @@ Public Class ConnectionTests
     End Sub
 
 End Class
+
+Public Class AutoDetectTests
+
+    <Fact>
+    Public Sub ProbeGoesToEachPortAndASilentPortMovesTheScanOn()
+        Using line As New IO.Ports.SerialPort(Environment.GetEnvironmentVariable("PT1801_DEVICE_SIDE")) With {.ReadTimeout = 3000}
+            line.Open()
+            line.DiscardInBuffer()
+            Dim log As New Concurrent.ConcurrentQueue(Of String), finished As New Threading.ManualResetEventSlim()
+            Dim found As Boolean = True
+            Dim header As New AMP_IP.Header With {
+                .Destination_Category = AMP_IP.Category_Type.Program_Timer_PT1801, .Destination_Address = AMP_IP.Address_Type.Standard,
+                .Source_Category = AMP_IP.Category_Type.General, .Source_Address = AMP_IP.Address_Type.Standard}
+            Using detect As New AMPAutoDetect(header, AMP_IP.Category_Type.Program_Timer_PT1801, {&H23, &H54, 1, 2}, Sub(s) log.Enqueue(s),
+                                              Sub(r)
+                                                  found = r.found_flag
+                                                  finished.Set()
+                                              End Sub)
+                Dim probe(11) As Byte
+                For i As Integer = 0 To probe.Length - 1
+                    probe(i) = CByte(line.ReadByte())
+                Next
+                Assert.Equal(New Byte() {&H41, &H54, &HFF, &H47, &HFF, 4, &H23, &H54, 1, 2, &H74, 13}, probe)
+                Assert.True(finished.Wait(10000))
+            End Using
+            Dim ports As String() = IO.Ports.SerialPort.GetPortNames()
+            Assert.False(found)
+            Assert.Equal(ports.Length + 1, log.Count)
+            Assert.Contains("[Failed] Timed out at port : /dev/ttyUSB0", log)
+            Assert.Equal("[Failed] SCANNED ALL PORTS", log.Last())
+        End Using
+    End Sub
+
+End Class

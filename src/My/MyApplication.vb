@@ -3,7 +3,12 @@ Namespace My
     Partial Friend Class MyApplication
 
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = Global.PT1801_Info.MainUI
+            ' "tester" as the one argument opens the Tester screen instead.
+            If Me.CommandLineArgs.Count = 1 AndAlso Me.CommandLineArgs(0) = "tester" Then
+                Me.MainForm = Global.PT1801_Info.Tester
+            Else
+                Me.MainForm = Global.PT1801_Info.MainUI
+            End If
         End Sub
 
     End Class
