@@ -4,7 +4,7 @@ Public Class ConnectionTests
 
     <Fact>
     Public Sub StartShowsTheVersionedTitleAndTheTimeOfDay()
-        Assert.Matches(" Version \d+\.\d+\.\d+", Main.Text)
+        Assert.EndsWith(" Version 1.0.0", Main.Text)
         Dim shown As TimeSpan = Control(Of TimerSelector)("TimeSelector_C").SelectedDateTime
         Assert.InRange((Now.TimeOfDay - shown).TotalSeconds, -1, 60)
         Assert.Equal(0, Tab)

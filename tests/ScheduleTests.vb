@@ -136,4 +136,20 @@ Public Class TimerSelectorTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub EveryHourTypedIsTaken()
+        Using host As New Form, selector As New TimerSelector
+            host.Controls.Add(selector)
+            host.Show()
+            Application.DoEvents()
+            selector.SelectedDateTime = New TimeSpan(8, 30, 15)
+            Dim typed As TextBox = UI.Find(Of DevComponents.Editors.IntegerInput)(selector, "HOUR").Controls.OfType(Of TextBox)().Single()
+            typed.Text = "9"
+            Assert.Equal(New TimeSpan(9, 30, 15), selector.SelectedDateTime)
+            ' Taking "9" made the box write "9" over its own text; the next edit counts all the same.
+            typed.Text = "7"
+            Assert.Equal(New TimeSpan(7, 30, 15), selector.SelectedDateTime)
+        End Using
+    End Sub
+
 End Class

@@ -149,6 +149,13 @@ Namespace DevComponents.DotNetBar
         End Sub
         Public Property ColorTable As eButtonColor
         Public Property Style As eDotNetBarStyle
+
+        ' Mono draws no caption that does not fit its text area as a whole line (a 24 px button
+        ' with a 10 pt font); this face takes the caption centred on the whole button.
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            ButtonRenderer.DrawButton(e.Graphics, ClientRectangle, Text, Font, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter, Focused,
+                                      If(Not Enabled, VisualStyles.PushButtonState.Disabled, If(Capture, VisualStyles.PushButtonState.Pressed, VisualStyles.PushButtonState.Normal)))
+        End Sub
     End Class
 
     Public Class LabelX
@@ -371,6 +378,13 @@ Namespace DevComponents.Editors
                 MyBase.Value = Math.Min(Maximum, Math.Max(Minimum, value))
             End Set
         End Property
+
+        ' Mono leaves ChangingText set when the box writes its own text unchanged, and would then
+        ' take the user's next edit for its own; the box is done writing when this returns.
+        Protected Overrides Sub UpdateEditText()
+            MyBase.UpdateEditText()
+            ChangingText = False
+        End Sub
     End Class
 
 End Namespace
