@@ -88,6 +88,9 @@ Public Class SerialInterface
             If disposing Then
                 Try
                     Me.SerialPort.Close()
+                    ' Under Mono a pending read outlives Close until bytes come or ReadTimeout passes,
+                    ' and would then read from a port opened after it; it is let end first.
+                    AsyncSerialReader?.AsyncWaitHandle.WaitOne(Me.SerialPort.ReadTimeout)
                 Catch ex As Exception
 
                 End Try

@@ -82,4 +82,26 @@ Public Class AutoDetectTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub APortReopenedAtOnceGetsEveryReply()
+        Using device As New DeviceStandIn()
+            Dim amp As New AMP_IP(Nothing, False), replies As New Threading.SemaphoreSlim(0)
+            AddHandler amp.OnParsed, Sub(p) replies.Release()
+            Dim target As New AMP_IP.Header With {
+                .Destination_Category = AMP_IP.Category_Type.Program_Timer_PT1801, .Destination_Address = AMP_IP.Address_Type.Module_1,
+                .Source_Category = AMP_IP.Category_Type.General, .Source_Address = AMP_IP.Address_Type.Standard}
+            Dim lost As Integer = 0
+            For i As Integer = 1 To 8
+                Dim port As New SerialInterface("/dev/ttyUSB0", AddressOf amp.Write)
+                amp.IO_Send = AddressOf port.Send
+                amp.Get_Device_Info_PT1801(target, AMP_IP.Packet_Type.Remote_Info_Read, AMP_IP.Category_Type.Program_Timer_PT1801, 1)
+                If Not replies.Wait(1500) Then lost += 1
+                ' The reply is in; the interface's next read is pending when it is disposed.
+                Threading.Thread.Sleep(50)
+                port.Dispose()
+            Next
+            Assert.Equal(0, lost)
+        End Using
+    End Sub
+
 End Class
