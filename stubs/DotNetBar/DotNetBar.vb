@@ -143,10 +143,6 @@ Namespace DevComponents.DotNetBar
 
     Public Class ButtonX
         Inherits Button
-        Public Sub New()
-            ' The button paints its own face, also on a transparent panel.
-            BackColor = SystemColors.Control
-        End Sub
         Public Property ColorTable As eButtonColor
         Public Property Style As eDotNetBarStyle
 
