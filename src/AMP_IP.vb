@@ -323,10 +323,8 @@ Public Class AMP_IP
             packets = packets Xor data
         Next
 
-        ' The constant &H21 (Remote_Mic_Enable) takes the place of the command byte in the
-        ' checksum. The checksum therefore equals the XOR of all data bytes only when Command is
-        ' Remote_Mic_Enable.
-        MAIN_SEND(MAIN_SEND.Length - 2) = &H21 Xor Remote_mic_type Xor Priority Xor packets
+        ' The checksum is the XOR of all data bytes: command, mic type, priority and zone bytes.
+        MAIN_SEND(MAIN_SEND.Length - 2) = Command Xor Remote_mic_type Xor Priority Xor packets
         MAIN_SEND(MAIN_SEND.Length - 1) = End_Packet 'CR
         ' The length counts the command, mic type and priority plus the zone bytes. It is written
         ' last because it depends on the zone count. Example: 16 zones give 2 zone bytes, length
@@ -805,7 +803,7 @@ Public Class AMP_IP
     Private Sub Read_Power_Amplifier(ByVal data As Byte(), ByVal headerdata As Header)
         ' The last field read is Standby, at index 44.
         If data.Length < 45 Then Return
-        Dim buffer(4) As Byte
+        Dim buffer(3) As Byte
         Dim PMD = New Power_Amplifier
 
         Array.Resize(PMD.Device_ID, 6)

@@ -26,6 +26,7 @@ Public Class ProtocolTests
         Amp.Get_Device_Info_PT1801(Target, AMP_IP.Packet_Type.Remote_Info_Read, AMP_IP.Category_Type.Program_Timer_PT1801, 7)
         Amp.Send(Target, AMP_IP.Packet_Type.Remote_Mic_Enable, AMP_IP.Remote_Mic_Type.PD2800, 2, Enumerable.Range(0, 16).Select(Function(i) i = 0 OrElse i = 9).ToArray())
         Amp.MR_SEND(Nothing, 3, AMP_IP.MRCOMMANDS.MR_TRIGGER_REQ, 5)
+        Amp.Send(Target, AMP_IP.Packet_Type.Remote_Mic_Disable, AMP_IP.Remote_Mic_Type.PD2800, 2, Enumerable.Range(0, 16).Select(Function(i) i = 0 OrElse i = 9).ToArray())
 
         Assert.Equal(Frame(Head, {8, &H41, 0}), Sent(0))
         Assert.Equal(Frame(Head, {&H32, &H10}), Sent(1))
@@ -35,6 +36,7 @@ Public Class ProtocolTests
         Assert.Equal(Frame(Head, {&H23, &H54, 1, 7}), Sent(5))
         Assert.Equal(Frame(Head, {&H21, 1, 2, 1, 2}), Sent(6))
         Assert.Equal(Frame({&H41, &H6D, 3, &H47, &HFF}, {&H40, 2, 5}), Sent(7))
+        Assert.Equal(Frame(Head, {&H22, 1, 2, 1, 2}), Sent(8))
         Assert.Equal(Frame(Head, {&H20, 1, 2}), Amp.Remote_Setting(Target, {1, 2}))
         Assert.Equal(Frame(Head, {&H40, 2, 1}), Amp.MR_TRIGGER(Target, 1))
         Assert.Equal(Frame(Head, {&H40, 0}), Amp.MR_SYNC(Target))
