@@ -6,20 +6,20 @@ Public Class TimerSelector
     Property SelectedDateTime() As TimeSpan
         Get
             If C_Format = TFORMAT.HOUR_12 Then
-                ' AMPM_SW on means AM; PM adds 12, so 3 PM gives 15.
-                Return New TimeSpan(IIf(AMPM_SW.Value, HOUR.Value, 12 + HOUR.Value), MINUTE.Value, SECONDS.Value)
+                ' AMPM_SW on means AM; PM adds 12, so 3 PM gives 15, 12 AM gives 0 and 12 PM 12.
+                Return New TimeSpan(IIf(AMPM_SW.Value, HOUR.Value Mod 12, 12 + HOUR.Value Mod 12), MINUTE.Value, SECONDS.Value)
             Else
                 Return New TimeSpan(HOUR.Value, MINUTE.Value, SECONDS.Value)
             End If
         End Get
         Set(value As TimeSpan)
             If C_Format = TFORMAT.HOUR_12 Then
-                ' Hours above 12 become PM, so 17 shows as 5 PM.
-                If (value.Hours > 12) Then
-                    HOUR.Value = value.Hours - 12
+                ' Hours from 12 on are PM, so 17 shows as 5 PM; hours 0 and 12 show as 12.
+                If (value.Hours >= 12) Then
+                    HOUR.Value = (value.Hours + 11) Mod 12 + 1
                     AMPM_SW.Value = False
                 Else
-                    HOUR.Value = value.Hours
+                    HOUR.Value = (value.Hours + 11) Mod 12 + 1
                     AMPM_SW.Value = True
                 End If
                 MINUTE.Value = value.Minutes
@@ -46,7 +46,7 @@ Public Class TimerSelector
             C_Format = TFORMAT.HOUR_24
             ' Converted here because C_Format is already HOUR_24, so the getter would skip the
             ' AM/PM step.
-            lTime = New TimeSpan(IIf(AMPM_SW.Value, HOUR.Value, 12 + HOUR.Value), MINUTE.Value, SECONDS.Value)
+            lTime = New TimeSpan(IIf(AMPM_SW.Value, HOUR.Value Mod 12, 12 + HOUR.Value Mod 12), MINUTE.Value, SECONDS.Value)
             HOUR.MaxValue = 24
             HOUR.MinValue = 0
             SelectedDateTime = lTime
@@ -54,12 +54,13 @@ Public Class TimerSelector
         Else
             C_Format = TFORMAT.HOUR_12
             AMPM_SW.Visible = True
-            ' The hour is split before the range narrows to 1-12, so 15 becomes 3 PM.
-            If HOUR.Value > 12 Then
-                lHour = HOUR.Value - 12
+            ' The hour is split before the range narrows to 1-12, so 15 becomes 3 PM, 12 is 12 PM
+            ' and 0 is 12 AM.
+            If HOUR.Value >= 12 Then
+                lHour = (HOUR.Value + 11) Mod 12 + 1
                 AMPM_SW.Value = False
             Else
-                lHour = HOUR.Value
+                lHour = (HOUR.Value + 11) Mod 12 + 1
                 AMPM_SW.Value = True
             End If
 

@@ -137,6 +137,30 @@ Public Class TimerSelectorTests
     End Sub
 
     <Fact>
+    Public Sub NoonAndMidnightKeepTheirHalfOfTheDay()
+        Using host As New Form, selector As New TimerSelector
+            host.Controls.Add(selector)
+            host.Show()
+            Application.DoEvents()
+            Dim switch24 = UI.Find(Of DevComponents.DotNetBar.Controls.SwitchButton)(selector, "SwitchButton1")
+            Dim am = UI.Find(Of DevComponents.DotNetBar.Controls.SwitchButton)(selector, "AMPM_SW")
+            Dim hour = UI.Find(Of DevComponents.Editors.IntegerInput)(selector, "HOUR")
+            For Each time As TimeSpan In {New TimeSpan(12, 15, 0), New TimeSpan(0, 45, 0)}
+                ' Switched to 12-hour, then set while in 12-hour; each time back to 24-hour.
+                For Each setIn12 As Boolean In {False, True}
+                    selector.SelectedDateTime = time
+                    switch24.Value = False
+                    If setIn12 Then selector.SelectedDateTime = time
+                    Assert.Equal({12, time.Hours \ 12}, {hour.Value, If(am.Value, 0, 1)})
+                    Assert.Equal(time, selector.SelectedDateTime)
+                    switch24.Value = True
+                    Assert.Equal(time.Hours, hour.Value)
+                Next
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EveryHourTypedIsTaken()
         Using host As New Form, selector As New TimerSelector
             host.Controls.Add(selector)
