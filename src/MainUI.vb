@@ -230,9 +230,10 @@ Public Class MainUI
             Case Else
 
                 'NON MATCHING PACKET
+                Exit Sub
         End Select
-        ' This runs after every parsed packet, including ones from other devices. Each reply
-        ' requests the next page, so pages load one at a time from PageStart to PageEnd.
+        ' Each PT1801 reply requests the next page, so pages load one at a time from PageStart
+        ' to PageEnd.
         If LoadingIndex < PageEnd.Value Then
             ProgressBarX1.Value = LoadingIndex
             LoadingIndex += 1
@@ -314,10 +315,10 @@ Public Class MainUI
             End If
             ScheduleData.SCHEDULE = ScheduleIndex.Value
             ScheduleData.CHANNEL = ChannelNumber.SelectedIndex + 1
-        ' Channel 9 is the last ChannelNumber entry. It is always sent with state 1, which is "ON"
-        ' in CSTATESTR.
+        ' Channel 9 is the last ChannelNumber entry. It offers only SKIP and ON, sent as their
+        ' CSTATESTR codes.
         If ScheduleData.CHANNEL = 9 Then
-            ScheduleData.STATE = CByte(1)
+            ScheduleData.STATE = IIf(ChannelState.SelectedIndex = CSKIP, CSKIP, CON)
             Else
                 ' ChannelState items are in CSTATESTR order, so the selected index is the state
                 ' code.
@@ -480,6 +481,7 @@ Public Class MainUI
       RPT_WIN.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedToolWindow
       RPT_WIN.ShowIcon = False
       RPT_WIN.ShowDialog()
+      RPT_WIN.Dispose()
    End Sub
 
    Private Sub TableLayoutPanel13_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles TableLayoutPanel13.Paint

@@ -29,7 +29,7 @@ Public Class FileMenuTests
         Connect()
         Dim file As New Schedules
         For Each fields As Object() In {
-                New Object() {1, "M.WEST", "ON", "06:30:00", "-", "Mon,Fri"},
+                New Object() {1, "M.WEST", "ON", "06:30:00", "-", "Mon,Fri,"},
                 New Object() {2, "x", "OFF", "01:02:03", "05\06\26", ""},
                 New Object() {3, "4", "PULSE", "12:00:00", "-", ""},
                 New Object() {4, "5", "BOGUS", "00:00:01", "-", "Sun"}}

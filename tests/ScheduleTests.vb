@@ -49,13 +49,13 @@ Public Class ScheduleTests
     End Sub
 
     <Fact>
-    Public Sub MWestOffersSkipAndOnAndIsAlwaysSentOn()
+    Public Sub MWestOffersSkipAndOnAndSendsTheOneChosen()
         Connect()
         Choose(8, 0, 1)
         Assert.Equal({"SKIP", "ON"}, Control(Of ComboBox)("ChannelState").Items.Cast(Of String)())
         Create()
-        Assert.StartsWith("Stored slot 1: channel 9 state 1 ", Stored(1))
-        Assert.Equal({"M.WEST", "ON"}, {Row(0).Channel, Row(0).State})
+        Assert.StartsWith("Stored slot 1: channel 9 state 0 ", Stored(1))
+        Assert.Equal({"M.WEST", "SKIP"}, {Row(0).Channel, Row(0).State})
         Control(Of ComboBox)("ChannelNumber").SelectedIndex = 0
         Assert.Equal(4, Control(Of ComboBox)("ChannelState").Items.Count)
     End Sub
