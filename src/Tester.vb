@@ -60,9 +60,8 @@ Public Class Tester
         Header.Source_Category = AMP_IP.Category_Type.General
 
         Dim i As Integer
-        ' Assigning the InputBox string to an Integer throws InvalidCastException on empty or
-        ' non-numeric input.
-        i = InputBox("INdex")
+        ' A cancelled box, or text that is not a number, starts no scan.
+        If Not Integer.TryParse(InputBox("INdex"), i) Then Exit Sub
         Dim auto As New AMPAutoDetect(Header, AMP_IP.Category_Type.Trigger_TT1805, {&H23, AMP_IP.Category_Type.Trigger_TT1805, &H1, i}, AddressOf WriteToLog, AddressOf Fin)
 
     End Sub

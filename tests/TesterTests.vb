@@ -30,6 +30,10 @@ Public Class TesterTests
 
     <Fact>
     Public Sub AutoScansEveryPortForATriggerAndLogsEach()
+        UI.Answer(Sub(box) UI.Press(box, "Cancel"))
+        UI.Find(Of Button)(Screen, "Button2").PerformClick()
+        Assert.Equal("", UI.Find(Of TextBox)(Screen, "TextBox1").Text)
+
         UI.Answer(Sub(box)
                       box.Controls.OfType(Of TextBox)().Single().Text = "3"
                       UI.Press(box, "OK")
