@@ -56,9 +56,14 @@ Partial Public Class AMPAutoDetect
             End With
         End Using
 
-        ' At least one port must exist, or SPorts(0) throws.
         SPorts = My.Computer.Ports.SerialPortNames.ToArray()
         Cur_Port_Index = 0
+        ' With no port at all, the scan ends at once as one that found nothing.
+        If SPorts.Length = 0 Then
+            WriteToLog.Invoke("[Failed] SCANNED ALL PORTS")
+            On_FinishedCB.Invoke(New PortDetectInfo(False, "", Nothing))
+            Return
+        End If
         CurrentCom = SPorts(0)
 
         ScanPort()
@@ -118,6 +123,7 @@ Partial Public Class AMPAutoDetect
     Protected Overridable Sub Dispose(disposing As Boolean)
         If Not Me.disposedValue Then
             If disposing Then
+                TO_Timer.Clear()
                 Try
                     Me.STE_SERIALPORT.Dispose()
                 Catch ex As Exception

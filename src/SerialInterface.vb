@@ -74,7 +74,14 @@ Public Class SerialInterface
                                                                                                           Catch
                                                                                                           End Try
                                                                                                       Catch ex As Exception
-
+                                                                                                          ' A callback that threw, or a failed read, leaves
+                                                                                                          ' an open port reading on.
+                                                                                                          If SerialPort.IsOpen Then
+                                                                                                              Try
+                                                                                                                  SerialReadAsync()
+                                                                                                              Catch
+                                                                                                              End Try
+                                                                                                          End If
                                                                                                       End Try
                                                                                                       ' The return value is discarded, since BeginRead
                                                                                                       ' takes an AsyncCallback.

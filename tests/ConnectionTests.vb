@@ -83,6 +83,45 @@ Public Class AutoDetectTests
     End Sub
 
     <Fact>
+    Public Sub WithNoSerialPortTheScanEndsFindingNothing()
+        ' An empty folder over /dev, in the line's own mount namespace, leaves no port to list.
+        Dim empty As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
+        Process.Start(New ProcessStartInfo("mount", "--bind " & empty & " /dev") With {.UseShellExecute = False}).WaitForExit()
+        Try
+            Assert.Empty(IO.Ports.SerialPort.GetPortNames())
+            Dim log As New List(Of String), found As Boolean? = Nothing
+            Using detect As New AMPAutoDetect(New AMP_IP.Header, AMP_IP.Category_Type.Program_Timer_PT1801, {&H23, &H54, 1, 1}, AddressOf log.Add, Sub(r) found = r.found_flag)
+            End Using
+            Assert.Equal({"[Failed] SCANNED ALL PORTS"}, log)
+            Assert.False(found)
+        Finally
+            Process.Start(New ProcessStartInfo("umount", "/dev") With {.UseShellExecute = False}).WaitForExit()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AReaderThatThrowsKeepsReceiving()
+        Using device As New DeviceStandIn()
+            Dim amp As New AMP_IP(Nothing, False), replies As New Threading.SemaphoreSlim(0), calls As Integer = 0
+            AddHandler amp.OnParsed, Sub(p) replies.Release()
+            Using port As New SerialInterface("/dev/ttyUSB0", Sub(data)
+                                                                  amp.Write(data)
+                                                                  calls += 1
+                                                                  If calls = 1 Then Throw New InvalidOperationException("a failing reader")
+                                                              End Sub)
+                amp.IO_Send = AddressOf port.Send
+                Dim target As New AMP_IP.Header With {
+                    .Destination_Category = AMP_IP.Category_Type.Program_Timer_PT1801, .Destination_Address = AMP_IP.Address_Type.Module_1,
+                    .Source_Category = AMP_IP.Category_Type.General, .Source_Address = AMP_IP.Address_Type.Standard}
+                For page As Integer = 1 To 2
+                    amp.Get_Device_Info_PT1801(target, AMP_IP.Packet_Type.Remote_Info_Read, AMP_IP.Category_Type.Program_Timer_PT1801, page)
+                    Assert.True(replies.Wait(1500), "no reply to page " & page)
+                Next
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub APortReopenedAtOnceGetsEveryReply()
         Using device As New DeviceStandIn()
             Dim amp As New AMP_IP(Nothing, False), replies As New Threading.SemaphoreSlim(0)
