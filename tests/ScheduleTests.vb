@@ -133,17 +133,8 @@ Public Class TimerSelectorTests
             switch24.Value = True
             Assert.Equal(21, UI.Find(Of DevComponents.Editors.IntegerInput)(selector, "HOUR").Value)
             Assert.Equal(New TimeSpan(21, 30, 0), selector.SelectedDateTime)
-        End Using
-    End Sub
 
-    <Fact>
-    Public Sub NoonAndMidnightKeepTheirHalfOfTheDay()
-        Using host As New Form, selector As New TimerSelector
-            host.Controls.Add(selector)
-            host.Show()
-            Application.DoEvents()
-            Dim switch24 = UI.Find(Of DevComponents.DotNetBar.Controls.SwitchButton)(selector, "SwitchButton1")
-            Dim am = UI.Find(Of DevComponents.DotNetBar.Controls.SwitchButton)(selector, "AMPM_SW")
+            ' Noon is 12 PM and midnight 12 AM.
             Dim hour = UI.Find(Of DevComponents.Editors.IntegerInput)(selector, "HOUR")
             For Each time As TimeSpan In {New TimeSpan(12, 15, 0), New TimeSpan(0, 45, 0)}
                 ' Switched to 12-hour, then set while in 12-hour; each time back to 24-hour.
