@@ -65,17 +65,11 @@ Public Class SerialInterface
                                                                                                           ' port is closed, EndRead throws and the catch ends
                                                                                                           ' this loop.
                                                                                                           SerialReadAsync()
-                                                                                                      Catch ex As TimeoutException
-                                                                                                          ' Mono ends a read that sees no byte within ReadTimeout
-                                                                                                          ' this way, where .NET Framework returns zero bytes. A port
-                                                                                                          ' closed meanwhile still ends the loop.
-                                                                                                          Try
-                                                                                                              SerialReadAsync()
-                                                                                                          Catch
-                                                                                                          End Try
                                                                                                       Catch ex As Exception
-                                                                                                          ' A callback that threw, or a failed read, leaves
-                                                                                                          ' an open port reading on.
+                                                                                                          ' A callback that threw, or a failed read, leaves an open
+                                                                                                          ' port reading on. Mono ends a read that sees no byte within
+                                                                                                          ' ReadTimeout with a TimeoutException, where .NET Framework
+                                                                                                          ' returns zero bytes.
                                                                                                           If SerialPort.IsOpen Then
                                                                                                               Try
                                                                                                                   SerialReadAsync()

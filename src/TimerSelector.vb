@@ -15,11 +15,10 @@ Public Class TimerSelector
         Set(value As TimeSpan)
             If C_Format = TFORMAT.HOUR_12 Then
                 ' Hours from 12 on are PM, so 17 shows as 5 PM; hours 0 and 12 show as 12.
+                HOUR.Value = (value.Hours + 11) Mod 12 + 1
                 If (value.Hours >= 12) Then
-                    HOUR.Value = (value.Hours + 11) Mod 12 + 1
                     AMPM_SW.Value = False
                 Else
-                    HOUR.Value = (value.Hours + 11) Mod 12 + 1
                     AMPM_SW.Value = True
                 End If
                 MINUTE.Value = value.Minutes
@@ -56,11 +55,10 @@ Public Class TimerSelector
             AMPM_SW.Visible = True
             ' The hour is split before the range narrows to 1-12, so 15 becomes 3 PM, 12 is 12 PM
             ' and 0 is 12 AM.
+            lHour = (HOUR.Value + 11) Mod 12 + 1
             If HOUR.Value >= 12 Then
-                lHour = (HOUR.Value + 11) Mod 12 + 1
                 AMPM_SW.Value = False
             Else
-                lHour = (HOUR.Value + 11) Mod 12 + 1
                 AMPM_SW.Value = True
             End If
 
