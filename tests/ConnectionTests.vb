@@ -52,6 +52,11 @@ End Class
 
 Public Class AutoDetectTests
 
+    ' Module 1's PT1801, which the device stand-in answers.
+    Private ReadOnly ModuleOne As New AMP_IP.Header With {
+        .Destination_Category = AMP_IP.Category_Type.Program_Timer_PT1801, .Destination_Address = AMP_IP.Address_Type.Module_1,
+        .Source_Category = AMP_IP.Category_Type.General, .Source_Address = AMP_IP.Address_Type.Standard}
+
     <Fact>
     Public Sub ProbeGoesToEachPortAndASilentPortMovesTheScanOn()
         Using line As New IO.Ports.SerialPort(Environment.GetEnvironmentVariable("PT1801_DEVICE_SIDE")) With {.ReadTimeout = 3000}
@@ -110,11 +115,8 @@ Public Class AutoDetectTests
                                                                   If calls = 1 Then Throw New InvalidOperationException("a failing reader")
                                                               End Sub)
                 amp.IO_Send = AddressOf port.Send
-                Dim target As New AMP_IP.Header With {
-                    .Destination_Category = AMP_IP.Category_Type.Program_Timer_PT1801, .Destination_Address = AMP_IP.Address_Type.Module_1,
-                    .Source_Category = AMP_IP.Category_Type.General, .Source_Address = AMP_IP.Address_Type.Standard}
                 For page As Integer = 1 To 2
-                    amp.Get_Device_Info_PT1801(target, AMP_IP.Packet_Type.Remote_Info_Read, AMP_IP.Category_Type.Program_Timer_PT1801, page)
+                    amp.Get_Device_Info_PT1801(ModuleOne, AMP_IP.Packet_Type.Remote_Info_Read, AMP_IP.Category_Type.Program_Timer_PT1801, page)
                     Assert.True(replies.Wait(1500), "no reply to page " & page)
                 Next
             End Using
@@ -126,14 +128,11 @@ Public Class AutoDetectTests
         Using device As New DeviceStandIn()
             Dim amp As New AMP_IP(Nothing, False), replies As New Threading.SemaphoreSlim(0)
             AddHandler amp.OnParsed, Sub(p) replies.Release()
-            Dim target As New AMP_IP.Header With {
-                .Destination_Category = AMP_IP.Category_Type.Program_Timer_PT1801, .Destination_Address = AMP_IP.Address_Type.Module_1,
-                .Source_Category = AMP_IP.Category_Type.General, .Source_Address = AMP_IP.Address_Type.Standard}
             Dim lost As Integer = 0
             For i As Integer = 1 To 8
                 Dim port As New SerialInterface("/dev/ttyUSB0", AddressOf amp.Write)
                 amp.IO_Send = AddressOf port.Send
-                amp.Get_Device_Info_PT1801(target, AMP_IP.Packet_Type.Remote_Info_Read, AMP_IP.Category_Type.Program_Timer_PT1801, 1)
+                amp.Get_Device_Info_PT1801(ModuleOne, AMP_IP.Packet_Type.Remote_Info_Read, AMP_IP.Category_Type.Program_Timer_PT1801, 1)
                 If Not replies.Wait(1500) Then lost += 1
                 ' The reply is in; the interface's next read is pending when it is disposed.
                 Threading.Thread.Sleep(50)

@@ -109,62 +109,65 @@ Public Class ScheduleTests
 End Class
 
 Public Class TimerSelectorTests
+    Implements IDisposable
+
+    Private ReadOnly Host As New Form
+    Private ReadOnly Selector As New TimerSelector
+
+    Public Sub New()
+        Host.Controls.Add(Selector)
+        Host.Show()
+        Application.DoEvents()
+    End Sub
 
     <Fact>
     Public Sub TwelveAndTwentyFourHourFormsGiveTheSameTime()
-        Using host As New Form, selector As New TimerSelector
-            host.Controls.Add(selector)
-            host.Show()
-            Application.DoEvents()
-            Dim switch24 = UI.Find(Of DevComponents.DotNetBar.Controls.SwitchButton)(selector, "SwitchButton1")
-            Dim am = UI.Find(Of DevComponents.DotNetBar.Controls.SwitchButton)(selector, "AMPM_SW")
-            Assert.True(switch24.Value)
+        Dim switch24 = UI.Find(Of DevComponents.DotNetBar.Controls.SwitchButton)(Selector, "SwitchButton1")
+        Dim am = UI.Find(Of DevComponents.DotNetBar.Controls.SwitchButton)(Selector, "AMPM_SW")
+        Dim hour = UI.Find(Of DevComponents.Editors.IntegerInput)(Selector, "HOUR")
+        Assert.True(switch24.Value)
 
-            selector.SelectedDateTime = New TimeSpan(15, 4, 5)
-            switch24.Value = False
-            Assert.Equal({3, 0}, {UI.Find(Of DevComponents.Editors.IntegerInput)(selector, "HOUR").Value, If(am.Value, 1, 0)})
-            Assert.Equal(New TimeSpan(15, 4, 5), selector.SelectedDateTime)
+        Selector.SelectedDateTime = New TimeSpan(15, 4, 5)
+        switch24.Value = False
+        Assert.Equal({3, 0}, {hour.Value, If(am.Value, 1, 0)})
+        Assert.Equal(New TimeSpan(15, 4, 5), Selector.SelectedDateTime)
 
-            selector.SelectedDateTime = New TimeSpan(9, 30, 0)
-            Assert.True(am.Value)
-            am.Value = False
-            Assert.Equal(New TimeSpan(21, 30, 0), selector.SelectedDateTime)
+        Selector.SelectedDateTime = New TimeSpan(9, 30, 0)
+        Assert.True(am.Value)
+        am.Value = False
+        Assert.Equal(New TimeSpan(21, 30, 0), Selector.SelectedDateTime)
 
-            switch24.Value = True
-            Assert.Equal(21, UI.Find(Of DevComponents.Editors.IntegerInput)(selector, "HOUR").Value)
-            Assert.Equal(New TimeSpan(21, 30, 0), selector.SelectedDateTime)
+        switch24.Value = True
+        Assert.Equal(21, hour.Value)
+        Assert.Equal(New TimeSpan(21, 30, 0), Selector.SelectedDateTime)
 
-            ' Noon is 12 PM and midnight 12 AM.
-            Dim hour = UI.Find(Of DevComponents.Editors.IntegerInput)(selector, "HOUR")
-            For Each time As TimeSpan In {New TimeSpan(12, 15, 0), New TimeSpan(0, 45, 0)}
-                ' Switched to 12-hour, then set while in 12-hour; each time back to 24-hour.
-                For Each setIn12 As Boolean In {False, True}
-                    selector.SelectedDateTime = time
-                    switch24.Value = False
-                    If setIn12 Then selector.SelectedDateTime = time
-                    Assert.Equal({12, time.Hours \ 12}, {hour.Value, If(am.Value, 0, 1)})
-                    Assert.Equal(time, selector.SelectedDateTime)
-                    switch24.Value = True
-                    Assert.Equal(time.Hours, hour.Value)
-                Next
+        ' Noon is 12 PM and midnight 12 AM.
+        For Each time As TimeSpan In {New TimeSpan(12, 15, 0), New TimeSpan(0, 45, 0)}
+            ' Switched to 12-hour, then set while in 12-hour; each time back to 24-hour.
+            For Each setIn12 As Boolean In {False, True}
+                Selector.SelectedDateTime = time
+                switch24.Value = False
+                If setIn12 Then Selector.SelectedDateTime = time
+                Assert.Equal({12, time.Hours \ 12}, {hour.Value, If(am.Value, 0, 1)})
+                Assert.Equal(time, Selector.SelectedDateTime)
+                switch24.Value = True
+                Assert.Equal(time.Hours, hour.Value)
             Next
-        End Using
+        Next
     End Sub
 
     <Fact>
     Public Sub EveryHourTypedIsTaken()
-        Using host As New Form, selector As New TimerSelector
-            host.Controls.Add(selector)
-            host.Show()
-            Application.DoEvents()
-            selector.SelectedDateTime = New TimeSpan(8, 30, 15)
-            Dim typed As TextBox = UI.Find(Of DevComponents.Editors.IntegerInput)(selector, "HOUR").Controls.OfType(Of TextBox)().Single()
-            typed.Text = "9"
-            Assert.Equal(New TimeSpan(9, 30, 15), selector.SelectedDateTime)
-            ' Taking "9" made the box write "9" over its own text; the next edit counts all the same.
-            typed.Text = "7"
-            Assert.Equal(New TimeSpan(7, 30, 15), selector.SelectedDateTime)
-        End Using
+        Selector.SelectedDateTime = New TimeSpan(8, 30, 15)
+        Dim typed As TextBox = UI.Find(Of DevComponents.Editors.IntegerInput)(Selector, "HOUR").Controls.OfType(Of TextBox)().Single()
+        typed.Text = "9"
+        Assert.Equal(New TimeSpan(9, 30, 15), Selector.SelectedDateTime)
+        ' Taking "9" made the box write "9" over its own text; the next edit counts all the same.
+        typed.Text = "7"
+        Assert.Equal(New TimeSpan(7, 30, 15), Selector.SelectedDateTime)
     End Sub
 
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Host.Dispose()
+    End Sub
 End Class
