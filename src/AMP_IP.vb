@@ -275,10 +275,10 @@ Public Class AMP_IP
     End Sub
 
     ''' <summary>
-    ''' Like Get_Device_Info, but with Infor as a fourth data byte, so the length is 4 and the frame
-    ''' 12 bytes. Infor must be 0 to 255.
+    ''' Like Get_Device_Info, but with Page as a fourth data byte, so the length is 4 and the frame
+    ''' 12 bytes. Page must be 0 to 255.
     ''' </summary>
-    Public Sub Get_Device_Info_PT1801(ByVal Target_Configure As Header, ByVal Command As Packet_Type, ByVal device As Category_Type, ByVal Infor As Integer)
+    Public Sub Get_Device_Info_PT1801(ByVal Target_Configure As Header, ByVal Command As Packet_Type, ByVal device As Category_Type, ByVal Page As Integer)
         Dim MAIN_SEND(11) As Byte 'A=0x41
 
         MAIN_SEND(0) = start_packet
@@ -291,7 +291,7 @@ Public Class AMP_IP
         MAIN_SEND(6) = Command
         MAIN_SEND(7) = device
         MAIN_SEND(8) = 1
-        MAIN_SEND(9) = Infor
+        MAIN_SEND(9) = Page
         MAIN_SEND(10) = MAIN_SEND(6) Xor MAIN_SEND(7) Xor MAIN_SEND(8) Xor MAIN_SEND(9)
         MAIN_SEND(11) = End_Packet
         IO_Send(MAIN_SEND, 0, MAIN_SEND.Length)
@@ -318,13 +318,13 @@ Public Class AMP_IP
         Array.Resize(MAIN_SEND, 11 + datasend.Length)
         Array.ConstrainedCopy(datasend, 0, MAIN_SEND, 9, datasend.Length)
 
-        Dim packets As Byte = 0
+        Dim zone_checksum As Byte = 0
         For Each data As Byte In datasend
-            packets = packets Xor data
+            zone_checksum = zone_checksum Xor data
         Next
 
         ' The checksum is the XOR of all data bytes: command, mic type, priority and zone bytes.
-        MAIN_SEND(MAIN_SEND.Length - 2) = Command Xor Remote_mic_type Xor Priority Xor packets
+        MAIN_SEND(MAIN_SEND.Length - 2) = Command Xor Remote_mic_type Xor Priority Xor zone_checksum
         MAIN_SEND(MAIN_SEND.Length - 1) = End_Packet 'CR
         ' The length counts the command, mic type and priority plus the zone bytes. It is written
         ' last because it depends on the zone count. Example: 16 zones give 2 zone bytes, length
@@ -463,14 +463,14 @@ Public Class AMP_IP
         Static state As PStates = PStates.ST_START_OF_PACKET
         Static data_stream As MemoryStream
         Static header As Header
-        Static MCData As Integer = 0
+        Static data_length As Integer = 0
         Dim i As Integer
 
         Select Case state
             Case PStates.ST_START_OF_PACKET
-                If data = &H41 Then
+                If data = start_packet Then
                     data_stream = New MemoryStream
-                    MCData = 0
+                    data_length = 0
                     header = New Header
                     state += 1
                 End If
@@ -487,20 +487,20 @@ Public Class AMP_IP
                 header.Source_Address = data
                 state += 1
             Case PStates.ST_DATA_LEN
-                MCData = data
+                data_length = data
                 state += 1
             Case PStates.ST_DATA
                 ' With a data length of 0, the first byte after the length restarts the parser.
                 ' Zero-length frames are therefore never delivered, and ProcessAMP always gets at
                 ' least one data byte.
-                If data_stream.Length >= MCData Then
+                If data_stream.Length >= data_length Then
                     state = PStates.ST_START_OF_PACKET
                 Else
                     data_stream.WriteByte(data)
 
-                    If data_stream.Length = MCData Then
+                    If data_stream.Length = data_length Then
                         state += 1
-                    ElseIf data_stream.Length > MCData Then
+                    ElseIf data_stream.Length > data_length Then
                         state = PStates.ST_START_OF_PACKET
                     End If
                 End If
@@ -513,7 +513,7 @@ Public Class AMP_IP
 
                 ' The checksum is the XOR of the data bytes only; the five header bytes and the
                 ' length byte are not included. Example: data 0x24, 0x41 gives 0x65.
-                For i = 0 To MCData - 1
+                For i = 0 To data_length - 1
                     CC = CC Xor data_stream.ReadByte
                 Next
 
@@ -596,7 +596,6 @@ Public Class AMP_IP
         Dim bytes As Integer = (zones \ 8) - 1
         Dim datasend(bytes) As Byte
 
-        Dim INCREMENT_SCKET As String = Chr(4 + bytes)
         Dim tempstate(zones - 1) As Boolean
         ' binary must hold at least zones entries; only the first zones of them are used.
         For i As Integer = 0 To tempstate.Length - 1
@@ -680,9 +679,9 @@ Public Class AMP_IP
     Private Sub Remote_Info_Reader(ByVal data As Byte(), ByVal headerdata As Header)
         If data.Length < 2 Then Return
         ' The second data byte names the device category whose layout follows.
-        Dim city As Category_Type = data(1)
+        Dim category As Category_Type = data(1)
 
-        Select Case city
+        Select Case category
             Case Category_Type.Power_Amplifier
                 Read_Power_Amplifier(data, headerdata)
             Case Category_Type.Dongle_PMX_6500
@@ -877,7 +876,6 @@ Public Class AMP_IP
 
     Private Sub Read_Battery_Charger(ByVal data As Byte(), ByVal headerdata As Header)
         If data.Length < 41 Then Return
-        Dim buffer(4) As Byte
         Dim battery = New Battery_Charger
 
         battery.Device_ID = Text.Encoding.ASCII.GetString(data, 3, 6)
@@ -1027,41 +1025,40 @@ Public Class AMP_IP
         ' 182 = 3 leading bytes + 6 ID + 4 firmware + 8 name + 1 address + 10 schedules × 16 bytes
         ' (9 fields and 7 day flags).
         If datapacket.Length < 182 Then Return
-        Dim strean = New MemoryStream(datapacket)
-        Dim channel As Integer = 0
+        Dim stream = New MemoryStream(datapacket)
         Dim PT18 = New PT1801
         Dim buffer(100) As Byte
 
-        strean.Position = 3
+        stream.Position = 3
 
-        strean.Read(buffer, 0, 6)
+        stream.Read(buffer, 0, 6)
         PT18.Device_ID = Text.Encoding.ASCII.GetString(buffer, 0, 6)
 
-        strean.Read(buffer, 0, 4)
+        stream.Read(buffer, 0, 4)
         PT18.Firmware_Version = Text.Encoding.ASCII.GetString(buffer, 0, 4)
 
-        strean.Read(buffer, 0, 8)
+        stream.Read(buffer, 0, 8)
         PT18.Device_Name = Text.Encoding.ASCII.GetString(buffer, 0, 8)
 
-        PT18.Address = strean.ReadByte
+        PT18.Address = stream.ReadByte
 
         Array.Resize(PT18.SCHEDULE_LIST, 10)
 
         For i As Integer = 0 To 9
-            PT18.SCHEDULE_LIST(i).SCHEDULE = strean.ReadByte
-            PT18.SCHEDULE_LIST(i).CHANNEL = strean.ReadByte
-            PT18.SCHEDULE_LIST(i).STATE = strean.ReadByte
-            PT18.SCHEDULE_LIST(i).HOUR = strean.ReadByte
-            PT18.SCHEDULE_LIST(i).MIN = strean.ReadByte
-            PT18.SCHEDULE_LIST(i).SEC = strean.ReadByte
-            PT18.SCHEDULE_LIST(i).DAY = strean.ReadByte
-            PT18.SCHEDULE_LIST(i).MONTH = strean.ReadByte
-            PT18.SCHEDULE_LIST(i).YEAR = strean.ReadByte
+            PT18.SCHEDULE_LIST(i).SCHEDULE = stream.ReadByte
+            PT18.SCHEDULE_LIST(i).CHANNEL = stream.ReadByte
+            PT18.SCHEDULE_LIST(i).STATE = stream.ReadByte
+            PT18.SCHEDULE_LIST(i).HOUR = stream.ReadByte
+            PT18.SCHEDULE_LIST(i).MIN = stream.ReadByte
+            PT18.SCHEDULE_LIST(i).SEC = stream.ReadByte
+            PT18.SCHEDULE_LIST(i).DAY = stream.ReadByte
+            PT18.SCHEDULE_LIST(i).MONTH = stream.ReadByte
+            PT18.SCHEDULE_LIST(i).YEAR = stream.ReadByte
 
             Array.Resize(PT18.SCHEDULE_LIST(i).DayOfWeek, 7)
             For v As Integer = 0 To 6
                 ' Any nonzero byte marks the day as active.
-                PT18.SCHEDULE_LIST(i).DayOfWeek(v) = CBool(strean.ReadByte)
+                PT18.SCHEDULE_LIST(i).DayOfWeek(v) = CBool(stream.ReadByte)
             Next
 
         Next
