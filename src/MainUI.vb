@@ -71,7 +71,7 @@ Public Class MainUI
 
         End Try
         ' Detection runs inside AMPAutoDetect, which reports through WriteToLog and DeviceFound.
-        Dim AD As New AMPAutoDetect(Header, AMP_IP.Category_Type.Program_Timer_PT1801, New Byte() {&H23, &H54, &H1, &H1S}, AddressOf WriteToLog, AddressOf DeviceFound)
+        Dim AD As New AMPAutoDetect(Header, AMP_IP.Category_Type.Program_Timer_PT1801, New Byte() {AMP_IP.Packet_Type.Remote_Info_Read, AMP_IP.Category_Type.Program_Timer_PT1801, &H1, &H1S}, AddressOf WriteToLog, AddressOf DeviceFound)
    End Sub
 
    ''' <summary>
@@ -288,9 +288,9 @@ Public Class MainUI
    ''' This returns the DOWSTR index of the first abbreviation found in the text. No match returns
    ''' 0, the same as Monday.
    ''' </summary>
-   Function GetDayIndex(ByVal DayStir As String) As Integer
+   Function GetDayIndex(ByVal DayText As String) As Integer
       For i As Integer = 0 To 6
-         If DayStir.Contains(DOWSTR(i)) Then
+         If DayText.Contains(DOWSTR(i)) Then
             Return i
          End If
       Next
@@ -298,12 +298,7 @@ Public Class MainUI
    End Function
 
    Private Sub ButtonX1_Click(sender As System.Object, e As System.EventArgs) Handles ButtonX1.Click
-      Dim NewHeader As AMP_IP.Header
       Dim ScheduleData As AMP_IP.PT1801_SCHEDULE
-      NewHeader.Destination_Category = AMP_IP.Category_Type.Program_Timer_PT1801
-      NewHeader.Destination_Address = Device_Address
-      NewHeader.Source_Category = AMP_IP.Category_Type.Dongle_PMX_6500
-            NewHeader.Source_Address = AMP_IP.Address_Type.Standard
             ScheduleData = Nothing
             If ChannelNumber.SelectedIndex = -1 Then
                 MsgBox("Please Select Channel Number !", MsgBoxStyle.Exclamation)
@@ -328,7 +323,7 @@ Public Class MainUI
       ' The row edited is at position ScheduleIndex - 1, so schedule 1 maps to row 0. This needs
       ' the table to hold the downloaded schedules in order with at least that many rows,
       ' otherwise Rows throws.
-      Dim CsvObj As Schedules.ScheduleTableRow = Schedules.ScheduleTable.Rows(ScheduleIndex.Value - 1)
+      Dim ScheduleRow As Schedules.ScheduleTableRow = Schedules.ScheduleTable.Rows(ScheduleIndex.Value - 1)
 
         If sched_type.SelectedIndex = -1 Then
             MsgBox("Please Select Schedule Type !", MsgBoxStyle.Exclamation)
@@ -339,42 +334,42 @@ Public Class MainUI
             ScheduleData.YEAR = Start_date.Value.Year
             ScheduleData.MONTH = Start_date.Value.Month
             ScheduleData.DAY = Start_date.Value.Day
-            CsvObj._Date = ScheduleData.DAY.ToString.PadLeft(2, "0") & "\" & ScheduleData.MONTH.ToString.PadLeft(2, "0") & "\" & ScheduleData.YEAR.ToString.PadLeft(2, "0")
+            ScheduleRow._Date = ScheduleData.DAY.ToString.PadLeft(2, "0") & "\" & ScheduleData.MONTH.ToString.PadLeft(2, "0") & "\" & ScheduleData.YEAR.ToString.PadLeft(2, "0")
         Else
             'Recurring
-            CsvObj.DOWS = ""
+            ScheduleRow.DOWS = ""
             For Each DayIndex As String In seldays.CheckedItems
                 ' GetDayIndex matches by name, so "Sunday", which is first in seldays, maps to
                 ' index 6 in DOWSTR order.
                 DayBoolean(GetDayIndex(DayIndex)) = True
-                CsvObj.DOWS += DOWSTR(GetDayIndex(DayIndex)) & ","
+                ScheduleRow.DOWS += DOWSTR(GetDayIndex(DayIndex)) & ","
             Next
             Try
                 ' With no day checked, LastIndexOf returns -1, Remove throws and DOWS stays empty.
-                CsvObj.DOWS = CsvObj.DOWS.Remove(CsvObj.DOWS.LastIndexOf(","))
+                ScheduleRow.DOWS = ScheduleRow.DOWS.Remove(ScheduleRow.DOWS.LastIndexOf(","))
             Catch ex As Exception
 
             End Try
             ScheduleData.YEAR = 0
             ScheduleData.MONTH = 0
             ScheduleData.DAY = 0
-            CsvObj._Date = "-"
+            ScheduleRow._Date = "-"
       End If
 
 
       ScheduleData.HOUR = TimeSelector_C.SelectedDateTime.Hours
       ScheduleData.MIN = TimeSelector_C.SelectedDateTime.Minutes
       ScheduleData.SEC = TimeSelector_C.SelectedDateTime.Seconds
-      CsvObj.Time = ScheduleData.HOUR.ToString.PadLeft(2, "0") & ":" & ScheduleData.MIN.ToString.PadLeft(2, "0") & ":" & ScheduleData.SEC.ToString.PadLeft(2, "0")
+      ScheduleRow.Time = ScheduleData.HOUR.ToString.PadLeft(2, "0") & ":" & ScheduleData.MIN.ToString.PadLeft(2, "0") & ":" & ScheduleData.SEC.ToString.PadLeft(2, "0")
       ScheduleData.DayOfWeek = DayBoolean
-      CsvObj.Description = schd_description.Text
-      CsvObj.State = CSTATESTR(ScheduleData.STATE)
+      ScheduleRow.Description = schd_description.Text
+      ScheduleRow.State = CSTATESTR(ScheduleData.STATE)
         If ScheduleData.CHANNEL = 9 Then
-            CsvObj.Channel = "M.WEST"
+            ScheduleRow.Channel = "M.WEST"
         Else
-            CsvObj.Channel = ScheduleData.CHANNEL
+            ScheduleRow.Channel = ScheduleData.CHANNEL
         End If
-      CsvObj.EndEdit()
+      ScheduleRow.EndEdit()
       ' The same packet is sent twice, 100 ms apart. The return values are not used.
       Set_Device_Info_PT1801(ScheduleData)
       Threading.Thread.Sleep(100)
@@ -389,9 +384,6 @@ Public Class MainUI
 
    '-- Uploads schedule information to device 
    Function Set_Device_Info_PT1801(ByVal DataSch As AMP_IP.PT1801_SCHEDULE) As Boolean
-      Dim CheckSum As Byte
-      Dim Buffer(26) As Byte
-      CheckSum = 0
       Dim Header As New AMP_IP.Header
       Header.Destination_Address = Device_Address
       Header.Destination_Category = AMP_IP.Category_Type.Program_Timer_PT1801
@@ -403,8 +395,8 @@ Public Class MainUI
                     ' These fixed bytes come before the schedule fields. The payload is 9 field
                     ' bytes plus 7 day flags.
                     .WriteByte(&H13)
-                    .WriteByte(&H24)
-                    .WriteByte(&H54S)
+                    .WriteByte(AMP_IP.Packet_Type.Remote_Info_Write)
+                    .WriteByte(AMP_IP.Category_Type.Program_Timer_PT1801)
                     .WriteByte(&H0S)
                     .WriteByte(DataSch.SCHEDULE)
                     .WriteByte(DataSch.CHANNEL)
@@ -490,7 +482,6 @@ Public Class MainUI
 
    Private Sub ScheduleReportToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ScheduleReportToolStripMenuItem.Click
       Dim ReportObj As New Microsoft.Reporting.WinForms.ReportViewer
-      Dim ParamObj() As ReportParameter = Nothing
       ' "rptdata" must match the dataset name in the embedded report.
       Dim NewDataSource As New ReportDataSource("rptdata", Me.Schedules.Tables("ScheduleTable"))
             ReportObj.LocalReport.ReportEmbeddedResource = "PT1801.schedrpt.rdlc"
@@ -530,11 +521,6 @@ Public Class MainUI
                 SPTAB.SelectedTabIndex = 2
                 Application.DoEvents()
                 For Each SchCfg As Schedules.ScheduleTableRow In Schedules.ScheduleTable
-                    Dim NewHeader As AMP_IP.Header
-                    NewHeader.Destination_Category = AMP_IP.Category_Type.Program_Timer_PT1801
-                    NewHeader.Destination_Address = Device_Address
-                    NewHeader.Source_Category = AMP_IP.Category_Type.Dongle_PMX_6500
-                    NewHeader.Source_Address = AMP_IP.Address_Type.Standard
                     Dim ScheduleData As AMP_IP.PT1801_SCHEDULE = Nothing
                     ScheduleData.SCHEDULE = SchCfg.SchNo
                     Try

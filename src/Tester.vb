@@ -62,14 +62,14 @@ Public Class Tester
         Dim i As Integer
         ' A cancelled box, or text that is not a number, starts no scan.
         If Not Integer.TryParse(InputBox("INdex"), i) Then Exit Sub
-        Dim auto As New AMPAutoDetect(Header, AMP_IP.Category_Type.Trigger_TT1805, {&H23, AMP_IP.Category_Type.Trigger_TT1805, &H1, i}, AddressOf WriteToLog, AddressOf Fin)
+        Dim auto As New AMPAutoDetect(Header, AMP_IP.Category_Type.Trigger_TT1805, {AMP_IP.Packet_Type.Remote_Info_Read, AMP_IP.Category_Type.Trigger_TT1805, &H1, i}, AddressOf WriteToLog, AddressOf ScanFinished)
 
     End Sub
 
     Public Sub WriteToLog(s As String)
         TextBox1.AppendText(s + ControlChars.NewLine)
     End Sub
-    Public Sub Fin(res As AMPAutoDetect.PortDetectInfo)
+    Public Sub ScanFinished(res As AMPAutoDetect.PortDetectInfo)
 
     End Sub
 

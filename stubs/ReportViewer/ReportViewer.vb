@@ -27,11 +27,6 @@ Namespace Microsoft.Reporting.WinForms
         Public Property Value As Object
     End Class
 
-    Public Class ReportParameter
-        Public Property Name As String
-        Public Property Values As New List(Of String)
-    End Class
-
     Public Class LocalReport
         Public Property ReportEmbeddedResource As String
         Public ReadOnly Property DataSources As New List(Of ReportDataSource)
