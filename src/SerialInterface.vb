@@ -24,7 +24,6 @@ Public Class SerialInterface
         Me.SerialPort.ReadTimeout = 3000
         ' Code page 28591 (ISO-8859-1) maps each byte 0 to 255 to the same character value.
         Me.SerialPort.Encoding = Encoding.GetEncoding(28591)
-        Me.SerialPort.ReadTimeout = 3000
 
         Me.SerialPort.WriteTimeout = 3000
         SerialReadAsync()
@@ -45,7 +44,7 @@ Public Class SerialInterface
     Sub SerialReadAsync()
         ' Bounds 0 To 2048 give a 2049-byte buffer.
         Dim state_buffer As Byte() = New Byte(0 To 2048) {}
-        AsyncSerialReader = SerialPort.BaseStream.BeginRead(state_buffer, 0, state_buffer.Length, Function(ar)
+        AsyncSerialReader = SerialPort.BaseStream.BeginRead(state_buffer, 0, state_buffer.Length, Sub(ar)
                                                                                                       Try
                                                                                                           Dim numberOfBytes As Integer = SerialPort.BaseStream.EndRead(ar)
                                                                                                           Dim ActualData As Byte() = Nothing
@@ -77,10 +76,7 @@ Public Class SerialInterface
                                                                                                               End Try
                                                                                                           End If
                                                                                                       End Try
-                                                                                                      ' The return value is discarded, since BeginRead
-                                                                                                      ' takes an AsyncCallback.
-                                                                                                      Return True
-                                                                                                  End Function, 0)
+                                                                                                  End Sub, 0)
     End Sub
     Protected Overridable Sub Dispose(disposing As Boolean)
 

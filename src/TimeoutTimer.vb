@@ -1,6 +1,5 @@
 Imports System.Timers
 Public Class TimeoutTimer
-    Dim TimeoutTimerRem As Integer = 0
     Private WithEvents TTimer As Timer
     Dim on_Timeout As Action
     Public Sub New(timeout As Integer, ByRef timeoutcb As Action)
