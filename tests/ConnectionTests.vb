@@ -1,6 +1,6 @@
-' The start, Connect, Download, Timeout and Refresh jobs against the device stand-in.
+' Starting, connecting, downloading, timing out and refreshing against the device stand-in.
 Public Class ConnectionTests
-    Inherits JobTest
+    Inherits MainWindowTest
 
     <Fact>
     Public Sub StartShowsTheVersionedTitleAndTheTimeOfDay()

@@ -1,6 +1,6 @@
-' The File menu's jobs against the device stand-in, with its dialogs answered.
+' The File menu's commands against the device stand-in, with its dialogs answered.
 Public Class FileMenuTests
-    Inherits JobTest
+    Inherits MainWindowTest
 
     Private Sub Menu(text As String)
         UI.MenuItem(Main, text).PerformClick()

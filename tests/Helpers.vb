@@ -1,5 +1,5 @@
-' What the job tests share: pumping the message loop, finding controls by name, answering modal
-' windows, and the device stand-in on the null-modem line (stubs/nullmodem.sh sets the line up).
+' What the tests share: pumping the message loop, finding controls by name, answering
+' modal windows, and the device stand-in on the null-modem line (stubs/nullmodem.sh sets it up).
 Imports System.Reflection
 
 Friend Module UI
@@ -103,10 +103,10 @@ Friend Class DeviceStandIn
 End Class
 
 ''' <summary>
-''' A job test: its own working folder (Desback.xml and saved files land there), a fresh device
-''' stand-in and MainUI shown as the program shows it.
+''' A main window test: its own working folder (Desback.xml and saved files land there), a fresh
+''' device stand-in and MainUI shown as the program shows it.
 ''' </summary>
-Public MustInherit Class JobTest
+Public MustInherit Class MainWindowTest
     Implements IDisposable
 
     Private ReadOnly home As String = Environment.CurrentDirectory

@@ -1,4 +1,4 @@
-' The AMP frame rules the jobs rest on: the builders' layout and checksums, and the byte parser.
+' The AMP frame rules the program rests on: the builders' layout and checksums, and the byte parser.
 Public Class ProtocolTests
 
     Private ReadOnly Sent As New List(Of Byte())

@@ -1,6 +1,6 @@
 ' Create Schedule, its frame, and the time selector, against the device stand-in.
 Public Class ScheduleTests
-    Inherits JobTest
+    Inherits MainWindowTest
 
     Private Sub Choose(channel As Integer, state As Integer, type As Integer)
         Control(Of ComboBox)("ChannelNumber").SelectedIndex = channel
