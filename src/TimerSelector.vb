@@ -40,12 +40,11 @@ Public Class TimerSelector
     End Sub
     Private Sub SwitchButton1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SwitchButton1.ValueChanged
         Dim lTime As TimeSpan
-        Dim lHour As Integer
+        ' The time is read in the old format before C_Format changes, and set again in the new one
+        ' once HOUR has its new range.
+        lTime = SelectedDateTime
         If SwitchButton1.Value Then
             C_Format = TFORMAT.HOUR_24
-            ' Converted here because C_Format is already HOUR_24, so the getter would skip the
-            ' AM/PM step.
-            lTime = New TimeSpan(IIf(AMPM_SW.Value, HOUR.Value Mod 12, 12 + HOUR.Value Mod 12), MINUTE.Value, SECONDS.Value)
             HOUR.MaxValue = 24
             HOUR.MinValue = 0
             SelectedDateTime = lTime
@@ -53,18 +52,9 @@ Public Class TimerSelector
         Else
             C_Format = TFORMAT.HOUR_12
             AMPM_SW.Visible = True
-            ' The hour is split before the range narrows to 1-12, so 15 becomes 3 PM, 12 is 12 PM
-            ' and 0 is 12 AM.
-            lHour = (HOUR.Value + 11) Mod 12 + 1
-            If HOUR.Value >= 12 Then
-                AMPM_SW.Value = False
-            Else
-                AMPM_SW.Value = True
-            End If
-
             HOUR.MaxValue = 12
             HOUR.MinValue = 1
-            HOUR.Value = lHour
+            SelectedDateTime = lTime
         End If
     End Sub
 
