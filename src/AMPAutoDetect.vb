@@ -64,7 +64,6 @@ Partial Public Class AMPAutoDetect
             On_FinishedCB.Invoke(New PortDetectInfo(False, "", Nothing))
             Return
         End If
-        CurrentCom = SPorts(0)
 
         ScanPort()
     End Sub
